@@ -118,9 +118,8 @@ Public Class MyTree
         Dim format As StringFormat = New StringFormat()
         format.Alignment = StringAlignment.Center
         Dim stringSizeL As SizeF = g.MeasureString(" " & Node.Tag & " ", Font)
-        ' RowBounds is not public, so it is read by reflection, and the property name must match
-        ' exactly.
-        Dim t_RowBounds As Rectangle = Node.GetType().GetProperty("RowBounds", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Node, Nothing)
+        ' The node's whole row: the tree's client width at the node's height.
+        Dim t_RowBounds As Rectangle = New Rectangle(0, Node.Bounds.Y, ClientSize.Width, Node.Bounds.Height)
         Dim BoundsEx As Rectangle = t_RowBounds
         ' The badge's x is the larger of a right-aligned spot and the spot just after the text.
         ' With row width 300 and badge text width 30, that gives 261; text ending at 120 gives

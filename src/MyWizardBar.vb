@@ -119,7 +119,9 @@ Public Class MyWizardBar
     Private Sub tabIdxChanded(sender As Object, e As EventArgs) Handles Tab.SelectedIndexChanged
 
         resetColor()
-        ' Needs a caption named "lbl" plus the page Name, which SetTab creates for each page.
+        ' The caption is "lbl" plus the page Name. SetTab makes them after moving the pages in, and
+        ' a page insert can select a page before then.
+        If Not LeftPanel.Controls.ContainsKey(preLabel + Tab.SelectedTab.Name) Then Return
         LeftPanel.Controls(preLabel + Tab.SelectedTab.Name).ForeColor = _labelHoverColor
 
     End Sub
