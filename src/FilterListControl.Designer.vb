@@ -134,7 +134,7 @@ Partial Class FilterListControl
         Me.FilterLink.TabStop = True
         Me.FilterLink.Tag = "40522"
         Me.FilterLink.Text = "筛选"
-        Me.FilterLink.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.FilterLink.TextAlign = System.Drawing.ContentAlignment.TopLeft
         Me.FilterLink.VisitedLinkColor = System.Drawing.Color.DimGray
         'SearchPanel
         Me.SearchPanel.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _

@@ -17,8 +17,12 @@ Public Class FilterListTests
         filterList.Init("Name", values, blanks, selected, 200, 300)
     End Sub
 
+    ''' <summary>A mouse press and release on the filter link's text.</summary>
     Private Sub PressFilter()
-        Invoke(filterList, "FilterLink_LinkClicked", Nothing, Nothing)
+        Dim link As LinkLabel = Part(filterList, "FilterLink")
+        Dim at As New MouseEventArgs(MouseButtons.Left, 1, 5, 8, 0)
+        Invoke(link, "OnMouseDown", at)
+        Invoke(link, "OnMouseUp", at)
     End Sub
 
     <Fact>
