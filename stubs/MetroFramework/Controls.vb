@@ -50,16 +50,15 @@ Namespace Controls
         End Property
     End Class
 
-    ''' <summary>A flat, borderless button that shows its Text like a link.</summary>
+    ''' <summary>A button drawn as its Text alone, like a link.</summary>
     Public Class MetroLink
         Inherits MetroButton
 
         Private _fontWeight As MetroLinkWeight
 
-        Public Sub New()
-            FlatStyle = FlatStyle.Flat
-            FlatAppearance.BorderSize = 0
-            Padding = New Padding(0)
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            TextRenderer.DrawText(e.Graphics, Text, Font, ClientRectangle, If(Enabled, ForeColor, SystemColors.GrayText),
+                                  TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
         End Sub
 
         Public Property FontWeight As MetroLinkWeight
