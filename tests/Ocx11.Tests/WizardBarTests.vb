@@ -21,15 +21,19 @@ Public Class WizardBarTests
         Return LeftPanel().Controls.Cast(Of Control).Select(Function(c) c.Name & "=" & c.Text)
     End Function
 
+    Private Sub AssertPagesMovedIn()
+        Assert.Equal({"one", "two", "three"}, Tab().TabPages.Cast(Of TabPage).Select(Function(p) p.Name))
+        Assert.Equal({"lblone=ONE", "lbltwo=TWO", "lblthree=THREE"}, Captions())
+        Assert.Equal(0, Tab().SelectedIndex)
+        Assert.False(Part(bar, "btnPre").Enabled)
+        Assert.True(Part(bar, "btnNext").Enabled)
+    End Sub
+
     <Fact>
     Public Sub SetTab_MovesPagesInWithACaptionEach()
         bar.SetTab(Pages())
         Using f = Host(bar)
-            Assert.Equal({"one", "two", "three"}, Tab().TabPages.Cast(Of TabPage).Select(Function(p) p.Name))
-            Assert.Equal({"lblone=ONE", "lbltwo=TWO", "lblthree=THREE"}, Captions())
-            Assert.Equal(0, Tab().SelectedIndex)
-            Assert.False(Part(bar, "btnPre").Enabled)
-            Assert.True(Part(bar, "btnNext").Enabled)
+            AssertPagesMovedIn()
         End Using
     End Sub
 
@@ -37,11 +41,7 @@ Public Class WizardBarTests
     Public Sub SetTab_AfterShowMovesAllPages()
         Using f = Host(bar)
             bar.SetTab(Pages())
-            Assert.Equal({"one", "two", "three"}, Tab().TabPages.Cast(Of TabPage).Select(Function(p) p.Name))
-            Assert.Equal({"lblone=ONE", "lbltwo=TWO", "lblthree=THREE"}, Captions())
-            Assert.Equal(0, Tab().SelectedIndex)
-            Assert.False(Part(bar, "btnPre").Enabled)
-            Assert.True(Part(bar, "btnNext").Enabled)
+            AssertPagesMovedIn()
         End Using
     End Sub
 
