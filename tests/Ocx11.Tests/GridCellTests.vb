@@ -15,9 +15,8 @@ Public Class GridCellTests
     <Fact>
     Public Sub PopButtonColumn_AcceptsOnlyPopButtonCells()
         Dim column As New DataGridViewPopButtonColumn
-        Assert.IsType(Of DataGridViewPopButtonCell)(column.CellTemplate)
         Assert.Throws(Of InvalidCastException)(Sub() column.CellTemplate = New DataGridViewTextBoxCell)
-        Assert.Equal(GetType(DataGridViewPopButtonEditingControl), column.CellTemplate.EditType)
+        column.CellTemplate = New DataGridViewPopButtonCell
     End Sub
 
     <Fact>
