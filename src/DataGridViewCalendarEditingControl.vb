@@ -23,13 +23,12 @@ Public Class DataGridViewCalendarEditingControl
             Return Me.Value.ToShortDateString()
         End Get
         Set(ByVal value As [Object])
-            ' Values that are not strings, or are empty strings, leave the picker's date
-            ' unchanged.
+            ' Values that are not strings, empty strings, or text that is not a date, leave the
+            ' picker's date unchanged.
             If TypeOf value Is String AndAlso Not String.IsNullOrEmpty(CStr(value)) Then
                 Dim text As String = CStr(value)
                 Dim dt As Date = Me.Value
-                Date.TryParse(text, dt)
-                Me.Value = dt
+                If Date.TryParse(text, dt) Then Me.Value = dt
             End If
         End Set
     End Property

@@ -16,7 +16,9 @@ Module GradientHelpers
         ' plain brush gives the exact color GDI+ produces at each row.
         Dim bmp As New Bitmap(1, rect.Height)
         Dim g As Graphics = Graphics.FromImage(bmp)
-        g.FillRectangle(result, New Rectangle(0, 0, 1, rect.Height))
+        ' The strip's row 0 is the rectangle's top edge, wherever that lies.
+        g.TranslateTransform(-rect.X, -rect.Y)
+        g.FillRectangle(result, New Rectangle(rect.X, rect.Y, 1, rect.Height))
         Dim cbn As New ColorBlend(4)
         ' The samples must be read before InterpolationColors is assigned below, because they come
         ' from this same brush.

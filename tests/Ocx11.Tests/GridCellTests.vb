@@ -81,6 +81,7 @@ Public Class GridCellTests
             grid.Dirty = False
             editor.EditingControlFormattedValue = 5
             editor.EditingControlFormattedValue = ""
+            editor.EditingControlFormattedValue = "no date"
             Assert.Equal(New Date(2024, 3, 5), editor.Value)
             Assert.False(grid.Dirty)
             editor.EditingControlFormattedValue = New Date(2025, 12, 31).ToShortDateString()

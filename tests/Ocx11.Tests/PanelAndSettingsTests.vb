@@ -50,3 +50,12 @@ Public Class SettingsTests
         Assert.False(SettingXmlHelper.m_customSetting.showSavePwd)
     End Sub
 End Class
+
+Public Class GradientTests
+    <Fact>
+    Public Sub BandedGradient_DoesNotDependOnWhereTheRectangleStarts()
+        Dim create = GetType(MyPage).Assembly.GetType("Ocx11.GradientHelpers").GetMethod("CreateBandedGradientBrush", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)
+        Dim colors = Function(top As Integer) CType(create.Invoke(Nothing, {New Rectangle(0, top, 10, 30), Color.White, Color.Navy}), Drawing2D.LinearGradientBrush).InterpolationColors.Colors.Select(Function(c) c.ToArgb())
+        Assert.Equal(colors(0), colors(40))
+    End Sub
+End Class
