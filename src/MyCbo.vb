@@ -92,8 +92,8 @@ Public Class MyCbo
                 AddItem(itemArr2(0), "", False)
             End If
 
-            If String.Compare(itemArr2(0).Trim, defaultVal.Trim) = 0 Then
-                UserIdx = i
+            If itemArr2.Length <= 2 AndAlso String.Compare(itemArr2(0).Trim, defaultVal.Trim) = 0 Then
+                UserIdx = Me.Items.Count - 1
             End If
         Next
 

@@ -136,8 +136,8 @@ Public Class MyNoEditCbo
                 Me.AddItem(itemItem(0), "", False)
             End If
 
-            If String.Compare(itemItem(0).Trim, defaultVal.Trim) = 0 Then
-                defSelIndex = i
+            If itemItem.Length <= 2 AndAlso String.Compare(itemItem(0).Trim, defaultVal.Trim) = 0 Then
+                defSelIndex = Me.Items.Count - 1
             End If
 
         Next

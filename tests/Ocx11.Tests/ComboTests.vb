@@ -13,6 +13,8 @@ Public Class ComboTests
             combo.SetItems("1:Yes,0:No", "0")
             Assert.Equal("No", combo.Text)
             Assert.Equal("0", combo.ItemData)
+            combo.SetItems("a:1:x,b:B,c:C", "c")
+            Assert.Equal("C", combo.Text)
             combo.SetItems({"a", "b", "c"}, " c ")
             Assert.Equal(2, combo.SelectedIndex)
             combo.SetItems({"1", "2"}, {"One", "Two"}, "x")
