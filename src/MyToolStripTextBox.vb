@@ -121,6 +121,7 @@ Public Class MyToolStripTextBox
 
         ' When focus moved to the clear button, keep it visible so its click can still clear.
         If btnClr.Focused Then
+            MyBase.OnLostFocus(e)
             Return
         End If
         'get postioned right after text box actually processes lost focus
@@ -163,8 +164,12 @@ Public Class MyToolStripTextBox
 #Region "Events"
 
     Protected Sub TextBox_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
-        'resizes based on visibility shown by this property
-        btnClr.BeginInvoke(New MethodInvoker(AddressOf btnClr_TextChange))
+        'resizes based on visibility shown by this property; with no window yet, at once
+        If TextBox.IsHandleCreated Then
+            btnClr.BeginInvoke(New MethodInvoker(AddressOf btnClr_TextChange))
+        Else
+            btnClr_TextChange()
+        End If
     End Sub
 
     Private Sub btnClr_TextChange()

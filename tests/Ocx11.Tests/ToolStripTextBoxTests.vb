@@ -1,7 +1,7 @@
 Public Class ToolStripTextBoxTests
     <Fact>
     Public Sub ClearButton_ShowsWithTextAndClearsIt()
-        Dim box As New MyToolStripTextBox
+        Dim box As New MyToolStripTextBox With {.Text = "set before any handle"}
         Dim strip As New MyToolStrip
         strip.Items.Add(box)
         Using f = Host(strip)
