@@ -56,6 +56,8 @@ Public Class MyWizardBar
         For i = t.TabPages.Count - 1 To 0 Step -1
             Tab.TabPages.Insert(0, t.TabPages(i))
         Next
+        ' Captions are made afresh for every page, old and new, in page order.
+        LeftPanel.Controls.Clear()
         For i = 0 To Tab.TabPages.Count - 1
             LeftPanel.Controls.Add(createLabel(Tab.TabPages(i).Name, Tab.TabPages(i).Text, i))
         Next

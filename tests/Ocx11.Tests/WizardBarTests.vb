@@ -42,6 +42,10 @@ Public Class WizardBarTests
         Using f = Host(bar)
             bar.SetTab(Pages())
             AssertPagesMovedIn()
+            Dim more As New TabControl
+            more.TabPages.Add("zero", "ZERO")
+            bar.SetTab(more)
+            Assert.Equal({"lblzero=ZERO", "lblone=ONE", "lbltwo=TWO", "lblthree=THREE"}, Captions())
         End Using
     End Sub
 
