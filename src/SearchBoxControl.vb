@@ -61,6 +61,8 @@ Public Class SearchBoxControl
     Private resultLabelWidth As Integer = 150 * FormResources.DPIRate
 
     Private Sub txtContent_TextChanged(sender As Object, e As EventArgs) Handles ContentTextBox.TextChanged
+        ' New text numbers its matches afresh, from the first.
+        m_iSelectedIndex = 1
         txtContent_search()
         ControlStatus()
 
@@ -245,7 +247,7 @@ Public Class SearchBoxControl
 
         If m_iSelectedIndex > 1 Then
             m_iSelectedIndex -= 1
-        Else
+        ElseIf totalFound > 0 Then
             m_iSelectedIndex = totalFound
         End If
 
@@ -407,9 +409,9 @@ Public Class SearchBoxControl
             Me.Width = ClearButton.Width
         End If
 
-        ' Keeps the right edge against the parent's right edge while the width changes, so Parent
-        ' must already be set.
-        Me.Location = New Point(Me.Parent.Width - Me.Width, Me.Location.Y)
+        ' Keeps the right edge against the parent's right edge while the width changes. Before the
+        ' control is placed in a parent, the location is left to the host.
+        If Me.Parent IsNot Nothing Then Me.Location = New Point(Me.Parent.Width - Me.Width, Me.Location.Y)
         m_bCollopsed = Not m_bCollopsed
     End Sub
 

@@ -31,6 +31,10 @@ Public Class SearchBoxTests
             Assert.Equal(Color.Orange, CellColor(1))
             Assert.Equal(Color.Yellow, CellColor(3))
             Assert.Equal(Color.Empty, CellColor(0))
+            box.SelectedIndex = 2
+            box.SearchTxtContent = "cab"
+            Assert.Equal("第 1 项，共 1 项", Result())
+            Assert.Equal(Color.Orange, CellColor(3))
         End Using
     End Sub
 
@@ -66,6 +70,10 @@ Public Class SearchBoxTests
             Assert.Equal("没有找到相关记录", Result())
             Assert.False(Part(box, "UpButton").Enabled)
             Assert.False(Part(box, "DownButton").Enabled)
+            box.CanUpDownWhenNoResult = True
+            box.SearchTxtContent = "zy"
+            Part(box, "UpButton").PerformClick()
+            Assert.Equal(1, box.SelectedIndex)
         End Using
     End Sub
 
@@ -88,6 +96,7 @@ Public Class SearchBoxTests
             Part(box, "ClearButton").PerformClick()
             Assert.False(box.Collopsed)
             Assert.Equal(width, box.Width)
+            Assert.True(New SearchBoxControl With {.CanCollopse = True}.Collopsed)
         End Using
     End Sub
 
