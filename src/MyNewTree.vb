@@ -37,6 +37,7 @@ Public Class MyNewTree
                 Me.TopPanel.BackColor = SystemColors.Control
                 Me.TopPanel.Padding = New Padding(0, 0, 0, 1)
             Else
+                Me.ResetBackColor()
                 Me.TopPanel.Padding = New Padding(0, 0, 0, 3)
             End If
             Me.Invalidate()
@@ -206,6 +207,7 @@ Public Class MyNewTree
             End If
             If _CreateNewTree Then
                 If _TempTree IsNot Nothing Then
+                    KeepFilteredState(MyTree1.Nodes)
                     MyTree1.Clear()
                     ' The selection is remembered by Name because the node objects are moved into
                     ' MyTree1 and found again by key.
@@ -314,6 +316,7 @@ Public Class MyNewTree
     Private Sub txtSearchNode_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSearchNode.TextChanged
         If _CreateNewTree Then
             If _TempTree IsNot Nothing Then
+                KeepFilteredState(MyTree1.Nodes)
                 MyTree1.Clear()
                 MyTree1.Visible = True
                 If _TempTree.SelectedNode Is Nothing Then
@@ -417,6 +420,17 @@ Public Class MyNewTree
     Private Sub CopyNode(ByVal x As System.Windows.Forms.TreeNodeCollection, ByVal newTreeNode As MyTree)
         For i As Integer = 0 To x.Count - 1
             newTreeNode.AddNode(CType(x.Item(i).Clone(), TreeNode), "", False, False)
+        Next
+    End Sub
+    ''' <summary>
+    ''' Carries the checks made in the filtered view back to the saved nodes, matched by Name,
+    ''' before those are restored.
+    ''' </summary>
+    Private Sub KeepFilteredState(ByVal x As TreeNodeCollection)
+        For Each Node As TreeNode In x
+            Dim saved As TreeNode = _TempTree.GetNode(Node.Name)
+            If saved IsNot Nothing Then saved.Checked = Node.Checked
+            KeepFilteredState(Node.Nodes)
         Next
     End Sub
     ''' <summary>

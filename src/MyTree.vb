@@ -105,7 +105,7 @@ Public Class MyTree
             ' Only root-level nodes get badges redrawn here.
             For Each myNode As TreeNode In Nodes
                 If myNode.Tag Is Nothing Then Continue For
-                If IsNumeric(myNode.Tag) = False Then Return
+                If IsNumeric(myNode.Tag) = False Then Continue For
                 DrawNumb(g, myNode)
             Next
             g.Dispose()
@@ -130,8 +130,11 @@ Public Class MyTree
         Dim size As Rectangle = New Rectangle(max, Node.Bounds.Y + 3, Math.Max(BoundsEx.Height - 4, stringSizeL.Width + 2), t_RowBounds.Height - 4)
         g.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
         g.PixelOffsetMode = System.Drawing.Drawing2D.PixelOffsetMode.HighQuality
-        g.FillEllipse(New SolidBrush(ColorTranslator.FromHtml("#f56c6c")), size)
+        Using badge As New SolidBrush(ColorTranslator.FromHtml("#f56c6c"))
+            g.FillEllipse(badge, size)
+        End Using
         g.DrawString(Node.Tag, Font, Brushes.White, size, format)
+        format.Dispose()
     End Sub
     Private Declare Unicode Function SetWindowTheme Lib "uxtheme.dll" (ByVal hWnd As IntPtr,
                        ByVal pszSubAppName As String,
@@ -491,7 +494,7 @@ out:
         '使父节点能被选中
         If node.Checked Then
             '取消前一个Checked = True节点的状态
-            If Not m_oCheckedNode Is Nothing AndAlso m_oCheckedNode.Name <> node.Name Then m_oCheckedNode.Checked = False
+            If Not m_oCheckedNode Is Nothing AndAlso m_oCheckedNode IsNot node Then m_oCheckedNode.Checked = False
             ' Keep this after the uncheck above. Unchecking the previous node re-enters
             ' OnAfterCheck and clears m_oCheckedNode, so this line then stores the new node.
             m_oCheckedNode = node
@@ -523,8 +526,9 @@ out:
             RemoveNodes(oNode)
         End If
         If m_oCheckedNode Is Nothing Then Return
-        ' The checked reference is cleared by key even when the key was not registered.
-        If m_oCheckedNode.Name = key Then
+        ' The checked reference is cleared by key even when the key was not registered, and when
+        ' the checked node went out of the tree with a removed ancestor.
+        If m_oCheckedNode.Name = key OrElse m_oCheckedNode.TreeView IsNot Me Then
             m_oCheckedNode = Nothing
         End If
     End Sub

@@ -48,6 +48,20 @@ Public Class SearchTreeTests
     End Sub
 
     <Fact>
+    Public Sub FilterMode_KeepsChecksMadeInTheFilteredView()
+        tree.CreateNewTree = True
+        tree.CheckBoxes = True
+        tree.MultiSelect = True
+        Using f = Host(tree)
+            Fill()
+            tree.txtSearchNode.Text = "o"
+            tree.GetNode("ord").Checked = True
+            tree.txtSearchNode.Text = ""
+            Assert.True(tree.GetNode("ord").Checked)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EventsAndTreeMethods_PassThrough()
         tree.CheckBoxes = True
         Using f = Host(tree)

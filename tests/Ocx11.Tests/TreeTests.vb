@@ -46,6 +46,13 @@ Public Class TreeTests
             Assert.Equal({"a1 True", "a1 False", "b True"}, changes)
             tree.Remove("b")
             Assert.Null(tree.CheckedNodes())
+            tree.GetNode("a1").Checked = True
+            tree.Remove("a")
+            Assert.Null(tree.CheckedNode)
+            Dim p = tree.Nodes.Add("P"), q = tree.Nodes.Add("Q")
+            p.Checked = True
+            q.Checked = True
+            Assert.False(p.Checked)
         End Using
     End Sub
 
