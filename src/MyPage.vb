@@ -97,7 +97,7 @@ Public Class MyPage
             Return mblnMultiSelect
         End Get
         Set(ByVal Value As Boolean)
-            If chkMulti.Visible = Value Then Exit Property
+            If mblnMultiSelect = Value AndAlso chkMulti.Visible = Value Then Exit Property
 
             mblnMultiSelect = Value
             If Not Value Then
@@ -132,7 +132,8 @@ Public Class MyPage
             If Not mblnMultiSelect Then Exit Property
             If chkMulti.Checked = Value Then Exit Property
             chkMulti.Checked = Value
-            RaiseEvent MultiChanged(Value)
+            ' A visible box reports the change from its CheckedChanged handler.
+            If Not chkMulti.Visible Then RaiseEvent MultiChanged(Value)
         End Set
     End Property
 
@@ -165,7 +166,7 @@ Public Class MyPage
             If Not mblnStatisticSelect Then Exit Property
             If chkStatistic.Checked = Value Then Exit Property
             chkStatistic.Checked = Value
-            RaiseEvent StatisticChanged(Value)
+            If Not chkStatistic.Visible Then RaiseEvent StatisticChanged(Value)
         End Set
     End Property
 
@@ -196,7 +197,7 @@ Public Class MyPage
             If Not mblnPreviewSelect Then Exit Property
             If chkPreview.Checked = Value Then Exit Property
             chkPreview.Checked = Value
-            RaiseEvent PreviewChanged(Value)
+            If Not chkPreview.Visible Then RaiseEvent PreviewChanged(Value)
         End Set
     End Property
 
@@ -357,10 +358,10 @@ Public Class MyPage
     ''' <param name="byPage">是否分页信息</param>
     ''' <param name="pageSize">每页记录行数</param>
     Public Sub SetPageInfo(ByVal byPage As Boolean, ByVal pageSize As Integer)
-        ' If the check state actually changes, chkByPage_CheckedChanged runs here. It raises
-        ' PageIndexChanged before the new size is stored below.
-        chkByPage.Checked = byPage
+        ' The size is stored first: if the check state actually changes, chkByPage_CheckedChanged
+        ' runs here and raises PageIndexChanged with it.
         mintOrgPageSize = pageSize
+        chkByPage.Checked = byPage
         UpdatePageSize(byPage)
     End Sub
 
@@ -522,9 +523,9 @@ Public Class MyPage
             ' to 1 through PageCount.
             If Not IsNumeric(txtPage.Text) Then
                 txtPage.Text = mintPageIndex.ToString
-            ElseIf CInt(txtPage.Text) > mintPageCount Then
+            ElseIf CDbl(txtPage.Text) > mintPageCount Then
                 txtPage.Text = mintPageCount.ToString
-            ElseIf CInt(txtPage.Text) < 1 Then
+            ElseIf CDbl(txtPage.Text) < 1 Then
                 txtPage.Text = CStr(1)
             End If
         End If

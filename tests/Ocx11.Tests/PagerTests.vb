@@ -54,8 +54,8 @@ Public Class PagerTests
         Using f = Host(pager)
             pager.SetPageInfo(True, 20)
             pager.SetPageInfo(False, 20)
-            pager.SetPageInfo(True, 20)
-            Assert.Equal({"1,0", "1,20"}, raised)
+            pager.SetPageInfo(True, 30)
+            Assert.Equal({"1,0", "1,30"}, raised)
             pager.ShowPageInfo("", 0, 45, 3)
             Assert.Equal("1/1", Part(pager, "lblPageNum").Text)
             pager.ByPage = False
