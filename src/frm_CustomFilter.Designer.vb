@@ -37,7 +37,7 @@ Partial Class frm_CustomFilter
         'Label1
         '
         Me.Label1.AutoSize = True
-        Me.Label1.Location = New System.Drawing.Point(12, -21)
+        Me.Label1.Location = New System.Drawing.Point(12, 20)
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(137, 12)
         Me.Label1.TabIndex = 0
