@@ -1,14 +1,14 @@
 Public Class MyNewTree
 
-    Dim _SearchTree As TreeNode
+    Dim _SelectedNode As TreeNode
     Dim _ImgTreeList As ImageList
     Dim _ShowSearch As Boolean
     Dim _Search As Boolean = True
     Dim _Scrollable As Boolean
     Dim _CreateNewTree As Boolean = False
-    Dim _FiltrateFlag As Boolean = False
+    Dim _Filtered As Boolean = False
     Dim _TempTree As MyTree
-    Dim _CheckedNode As String
+    Dim _SelectedName As String
     Dim _HasBorder As Boolean = False
 
     Public Event AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
@@ -87,11 +87,11 @@ Public Class MyNewTree
     ''' </summary>
     Public Property SelectedNode() As System.Windows.Forms.TreeNode
         Get
-            Return _SearchTree
+            Return _SelectedNode
         End Get
         Set(ByVal value As System.Windows.Forms.TreeNode)
-            _SearchTree = value
-            MyTree1.SelectedNode = _SearchTree
+            _SelectedNode = value
+            MyTree1.SelectedNode = _SelectedNode
         End Set
     End Property
     Public ReadOnly Property Nodes() As System.Windows.Forms.TreeNodeCollection
@@ -141,11 +141,11 @@ Public Class MyNewTree
                 Return
             End If
             If _CreateNewTree Then
-                FiltrateTree()
+                FilterTree()
             Else
                 ' Removes the previous highlights first so only matches of the current text stay
                 ' gold.
-                CloseNode(MyTree1.Nodes)
+                ClearHighlights(MyTree1.Nodes)
                 Dim firstNode As TreeNode = Nothing
                 SearchKey(MyTree1.Nodes, firstNode)
                 If firstNode IsNot Nothing Then
@@ -179,7 +179,7 @@ Public Class MyNewTree
             ' Matching is a case-insensitive substring test on the trimmed node text; the query
             ' itself is not trimmed. For example "  Report A " matches "rep" but not " rep".
             If InStr(UCase(Trim(Node.Text)), UCase(txtSearchNode.Text)) > 0 Then
-                ExpendParent(Node)
+                ExpandParent(Node)
                 Node.BackColor = Color.Gold
                 If firstNode Is Nothing Then
                     firstNode = Node
@@ -190,7 +190,7 @@ Public Class MyNewTree
             End If
         Next
     End Sub
-    Private Sub ExpendParent(ByVal node As TreeNode)
+    Private Sub ExpandParent(ByVal node As TreeNode)
         Dim TempNode As TreeNode
         TempNode = node.Parent
         While TempNode IsNot Nothing
@@ -200,9 +200,9 @@ Public Class MyNewTree
     End Sub
     Private Sub txtSearchNode_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSearchNode.KeyPress
         If e.KeyChar = Convert.ToChar(13) Then
-            ' FiltrateTree sets _FiltrateFlag and the next text change clears it, so pressing
+            ' FilterTree sets _Filtered and the next text change clears it, so pressing
             ' Enter again with unchanged text does nothing.
-            If txtSearchNode.Text = "" Or _FiltrateFlag Then
+            If txtSearchNode.Text = "" Or _Filtered Then
                 Return
             End If
             If _CreateNewTree Then
@@ -212,17 +212,17 @@ Public Class MyNewTree
                     ' The selection is remembered by Name because the node objects are moved into
                     ' MyTree1 and found again by key.
                     If _TempTree.SelectedNode Is Nothing Then
-                        _CheckedNode = ""
+                        _SelectedName = ""
                     Else
-                        _CheckedNode = _TempTree.SelectedNode.Name
+                        _SelectedName = _TempTree.SelectedNode.Name
                     End If
-                    CopyCheckNode(_TempTree.Nodes, MyTree1, "")
-                    MyTree1.SelectedNode = MyTree1.GetNode(_CheckedNode)
+                    MoveNodes(_TempTree.Nodes, MyTree1, "")
+                    MyTree1.SelectedNode = MyTree1.GetNode(_SelectedName)
                     _TempTree = Nothing
                 End If
-                FiltrateTree()
+                FilterTree()
             Else
-                CloseNode(MyTree1.Nodes)
+                ClearHighlights(MyTree1.Nodes)
                 Dim firstNode As TreeNode = Nothing
                 SearchKey(MyTree1.Nodes, firstNode)
                 If firstNode IsNot Nothing Then
@@ -238,13 +238,13 @@ Public Class MyNewTree
     ''' Resets only Gold backgrounds. Other node colors set by the host are kept, but a Gold set by
     ''' the host is cleared too.
     ''' </summary>
-    Private Sub CloseNode(ByVal x As System.Windows.Forms.TreeNodeCollection)
+    Private Sub ClearHighlights(ByVal x As System.Windows.Forms.TreeNodeCollection)
         For Each Node As TreeNode In x
             If Node.BackColor = Color.Gold Then
                 Node.BackColor = Color.Empty
             End If
             If Node.Nodes.Count > 0 Then
-                CloseNode(Node.Nodes)
+                ClearHighlights(Node.Nodes)
             End If
         Next
     End Sub
@@ -271,7 +271,7 @@ Public Class MyNewTree
             SearchButton.Image = SearchIcons.Images.Item(0)
         End If
         _Search = True
-        _FiltrateFlag = False
+        _Filtered = False
         txtSearchNode.Text = ""
 
     End Sub
@@ -302,7 +302,7 @@ Public Class MyNewTree
         RaiseEvent BeforeExpand(sender, e)
 
     End Sub
-    Private Sub MyTree1_AfterExpend(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles MyTree1.AfterExpand
+    Private Sub MyTree1_AfterExpand(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles MyTree1.AfterExpand
         RaiseEvent AfterExpand(sender, e)
     End Sub
     Private Sub MyTree1_AfterCollapse(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles MyTree1.AfterCollapse
@@ -320,20 +320,20 @@ Public Class MyNewTree
                 MyTree1.Clear()
                 MyTree1.Visible = True
                 If _TempTree.SelectedNode Is Nothing Then
-                    _CheckedNode = ""
+                    _SelectedName = ""
                 Else
-                    _CheckedNode = _TempTree.SelectedNode.Name
+                    _SelectedName = _TempTree.SelectedNode.Name
                 End If
-                CopyCheckNode(_TempTree.Nodes, MyTree1, "")
-                MyTree1.SelectedNode = MyTree1.GetNode(_CheckedNode)
+                MoveNodes(_TempTree.Nodes, MyTree1, "")
+                MyTree1.SelectedNode = MyTree1.GetNode(_SelectedName)
                 _TempTree = Nothing
             End If
-            FiltrateTree()
+            FilterTree()
             _Search = False
             SearchButton.Image = SearchIcons.Images.Item(1)
         Else
             If txtSearchNode.Text = "" Then
-                CloseNode(MyTree1.Nodes)
+                ClearHighlights(MyTree1.Nodes)
             End If
         End If
 
@@ -344,7 +344,7 @@ Public Class MyNewTree
             SearchButton.Image = SearchIcons.Images.Item(0)
             _TempTree = Nothing
         End If
-        _FiltrateFlag = False
+        _Filtered = False
     End Sub
     Private Sub MyTree1_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles MyTree1.NodeMouseDoubleClick
         RaiseEvent NodeMouseDoubleClick(sender, e)
@@ -354,36 +354,36 @@ Public Class MyNewTree
     End Sub
     ''' <summary>
     ''' Builds the filtered tree from clones. newTree gets clones of the top-level nodes,
-    ''' _resultTree gets them re-keyed by Name, and RemoveUnuseNode prunes _resultTree. On the first
+    ''' resultTree gets them re-keyed by Name, and RemoveUnusedNodes prunes resultTree. On the first
     ''' filter the live nodes are moved into _TempTree as the restore copy, which empties MyTree1.
     ''' If nothing matched, MyTree1 stays empty. Otherwise it receives the clones, so node objects
     ''' the host held before filtering are no longer in the tree.
     ''' </summary>
-    Private Sub FiltrateTree()
+    Private Sub FilterTree()
         Dim newTree As MyTree = New MyTree
-        Dim _resultTree As MyTree = New MyTree
+        Dim resultTree As MyTree = New MyTree
 
         CopyNode(MyTree1.Nodes, newTree)
-        CopyCheckNode(newTree.Nodes, _resultTree, "")
-        RemoveUnuseNode(MyTree1.Nodes, _resultTree)
+        MoveNodes(newTree.Nodes, resultTree, "")
+        RemoveUnusedNodes(MyTree1.Nodes, resultTree)
         If Me._TempTree Is Nothing Then
             _TempTree = New MyTree
             If MyTree1.SelectedNode Is Nothing Then
-                _CheckedNode = ""
+                _SelectedName = ""
             Else
-                _CheckedNode = MyTree1.SelectedNode.Name
+                _SelectedName = MyTree1.SelectedNode.Name
             End If
-            CopyCheckNode(MyTree1.Nodes, _TempTree, "")
-            _TempTree.SelectedNode = _TempTree.GetNode(_CheckedNode)
+            MoveNodes(MyTree1.Nodes, _TempTree, "")
+            _TempTree.SelectedNode = _TempTree.GetNode(_SelectedName)
         End If
 
-        If _resultTree.SelectedNode IsNot Nothing Then
-            _CheckedNode = _resultTree.SelectedNode.Name
-            CopyCheckNode(_resultTree.Nodes, MyTree1, "")
-            MyTree1.SelectedNode = MyTree1.GetNode(_CheckedNode)
+        If resultTree.SelectedNode IsNot Nothing Then
+            _SelectedName = resultTree.SelectedNode.Name
+            MoveNodes(resultTree.Nodes, MyTree1, "")
+            MyTree1.SelectedNode = MyTree1.GetNode(_SelectedName)
             MyTree1.ExpandAll()
         End If
-        _FiltrateFlag = True
+        _Filtered = True
 
     End Sub
     ''' <summary>
@@ -392,7 +392,7 @@ Public Class MyNewTree
     ''' count is checked, so a non-matching parent survives only if a match remains below it. The
     ''' first match in pre-order becomes the selection.
     ''' </summary>
-    Private Sub RemoveUnuseNode(ByVal x As System.Windows.Forms.TreeNodeCollection, ByVal resultTree As MyTree)
+    Private Sub RemoveUnusedNodes(ByVal x As System.Windows.Forms.TreeNodeCollection, ByVal resultTree As MyTree)
         For i As Integer = 0 To x.Count - 1
             ' Uses the same match rule as SearchKey. With an empty query InStr returns 1, so every
             ' node is kept; clearing the box in filter mode rebuilds the whole tree this way.
@@ -401,7 +401,7 @@ Public Class MyNewTree
                     resultTree.Remove(x.Item(i).Name)
 
                 Else
-                    RemoveUnuseNode(x.Item(i).Nodes, resultTree)
+                    RemoveUnusedNodes(x.Item(i).Nodes, resultTree)
                     If resultTree.GetNode(x.Item(i).Name).Nodes.Count = 0 Then
                         resultTree.Remove(x.Item(i).Name)
                     End If
@@ -411,15 +411,15 @@ Public Class MyNewTree
                     resultTree.SelectedNode = resultTree.GetNode(x.Item(i).Name)
                 End If
                 If resultTree.GetNode(x.Item(i).Name).Nodes.Count > 0 Then
-                    RemoveUnuseNode(x.Item(i).Nodes, resultTree)
+                    RemoveUnusedNodes(x.Item(i).Nodes, resultTree)
                 End If
             End If
 
         Next
     End Sub
-    Private Sub CopyNode(ByVal x As System.Windows.Forms.TreeNodeCollection, ByVal newTreeNode As MyTree)
+    Private Sub CopyNode(ByVal x As System.Windows.Forms.TreeNodeCollection, ByVal newTree As MyTree)
         For i As Integer = 0 To x.Count - 1
-            newTreeNode.AddNode(CType(x.Item(i).Clone(), TreeNode), "", False, False)
+            newTree.AddNode(CType(x.Item(i).Clone(), TreeNode), "", False, False)
         Next
     End Sub
     ''' <summary>
@@ -434,20 +434,20 @@ Public Class MyNewTree
         Next
     End Sub
     ''' <summary>
-    ''' Moves every node of x into newTreeNode under the parent key fkey, leaving x empty. The nodes
+    ''' Moves every node of x into newTree under the parent key fkey, leaving x empty. The nodes
     ''' are copied to an array first because removing from a collection while walking it would skip
     ''' entries. Each node's children are re-added under its Name, so Names must be unique across
     ''' the tree for the hierarchy to rebuild. An empty x gives a zero-length array and does
     ''' nothing.
     ''' </summary>
-    Private Sub CopyCheckNode(ByVal x As TreeNodeCollection, ByVal newTreeNode As MyTree, Optional ByVal fkey As String = "")
+    Private Sub MoveNodes(ByVal x As TreeNodeCollection, ByVal newTree As MyTree, Optional ByVal fkey As String = "")
         Dim nodes(x.Count - 1) As TreeNode
         x.CopyTo(nodes, 0)
         For i As Integer = 0 To nodes.Length - 1
             x.Remove(nodes(i))
-            newTreeNode.AddNode(nodes(i), fkey, False, False)
+            newTree.AddNode(nodes(i), fkey, False, False)
             If nodes(i).Nodes.Count > 0 Then
-                CopyCheckNode(nodes(i).Nodes, newTreeNode, nodes(i).Name)
+                MoveNodes(nodes(i).Nodes, newTree, nodes(i).Name)
             End If
         Next
     End Sub
