@@ -3,7 +3,7 @@ Imports System.Xml
 <System.Drawing.ToolboxBitmap(GetType(System.Windows.Forms.TreeView))> _
 Public Class MyTree
     Inherits TreeView
-#Region "Slef"
+#Region "Self"
     ''' <summary>
     ''' CheckBoxes为True时，仅在叶子节点上显示复选框（仅内存数据）
     ''' </summary>
@@ -59,7 +59,7 @@ Public Class MyTree
         End Set
     End Property
     Dim NeedDrawNode As Boolean = True
-#Region "CustomDrawNode1"
+#Region "CustomDrawNode"
     Private Sub MyTree_DrawNodeCustom(c As Object, e As DrawTreeNodeEventArgs) Handles Me.DrawNode
         e.DrawDefault = True
         If e.Node.Tag Is Nothing Then Return
@@ -108,7 +108,6 @@ Public Class MyTree
                 If IsNumeric(myNode.Tag) = False Then Continue For
                 DrawNumb(g, myNode)
             Next
-            g.Dispose()
         End Using
     End Sub
     ''' <summary>
@@ -117,23 +116,22 @@ Public Class MyTree
     Private Sub DrawNumb(g As Graphics, Node As TreeNode)
         Dim format As StringFormat = New StringFormat()
         format.Alignment = StringAlignment.Center
-        Dim stringSizeL As SizeF = g.MeasureString(" " & Node.Tag & " ", Font)
+        Dim textSize As SizeF = g.MeasureString(" " & Node.Tag & " ", Font)
         ' The node's whole row: the tree's client width at the node's height.
-        Dim t_RowBounds As Rectangle = New Rectangle(0, Node.Bounds.Y, ClientSize.Width, Node.Bounds.Height)
-        Dim BoundsEx As Rectangle = t_RowBounds
+        Dim rowBounds As Rectangle = New Rectangle(0, Node.Bounds.Y, ClientSize.Width, Node.Bounds.Height)
         ' The badge's x is the larger of a right-aligned spot and the spot just after the text.
         ' With row width 300 and badge text width 30, that gives 261; text ending at 120 gives
         ' 124; the badge goes at 261.
-        Dim max = Math.Max(t_RowBounds.Width - stringSizeL.Width - 5 - 4, Node.Bounds.X + Node.Bounds.Width + 4)
+        Dim badgeX = Math.Max(rowBounds.Width - textSize.Width - 5 - 4, Node.Bounds.X + Node.Bounds.Width + 4)
         ' The width is at least the row height minus 4, so short numbers still draw as a circle. A
         ' 23-pixel row gives a width of at least 19.
-        Dim size As Rectangle = New Rectangle(max, Node.Bounds.Y + 3, Math.Max(BoundsEx.Height - 4, stringSizeL.Width + 2), t_RowBounds.Height - 4)
+        Dim badgeBounds As Rectangle = New Rectangle(badgeX, Node.Bounds.Y + 3, Math.Max(rowBounds.Height - 4, textSize.Width + 2), rowBounds.Height - 4)
         g.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
         g.PixelOffsetMode = System.Drawing.Drawing2D.PixelOffsetMode.HighQuality
         Using badge As New SolidBrush(ColorTranslator.FromHtml("#f56c6c"))
-            g.FillEllipse(badge, size)
+            g.FillEllipse(badge, badgeBounds)
         End Using
-        g.DrawString(Node.Tag, Font, Brushes.White, size, format)
+        g.DrawString(Node.Tag, Font, Brushes.White, badgeBounds, format)
         format.Dispose()
     End Sub
     Private Declare Unicode Function SetWindowTheme Lib "uxtheme.dll" (ByVal hWnd As IntPtr,
@@ -162,7 +160,7 @@ Public Class MyTree
             If Not CheckBoxes Then Return
             If m_bLeafOnly = value Then Return
             m_bLeafOnly = value
-            RadioPartentNode()
+            UpdateParentCheckBoxes()
         End Set
     End Property
     ''' <summary>
@@ -187,18 +185,18 @@ Public Class MyTree
     ''' <summary>
     '''  CheckBoxes为True时，父节点是否能选中于此无影响sT
     ''' </summary>
-    Private Sub RadioPartentNode()
+    Private Sub UpdateParentCheckBoxes()
         If Not CheckBoxes Then Return
         If Nodes.Count = 0 Then Return
         ' The walk starts at the first root, follows siblings and recurses into children. Only
         ' nodes with children change: they are hidden in LeafOnly mode and shown otherwise.
-        RadioPartentNode(Nodes(0))
+        UpdateParentCheckBoxes(Nodes(0))
     End Sub
-    Private Sub RadioPartentNode(Node As TreeNode)
+    Private Sub UpdateParentCheckBoxes(Node As TreeNode)
         Do While Node IsNot Nothing
             If Not Node.FirstNode Is Nothing Then
                 SetCheckBoxState(Node, IIf(m_bLeafOnly, 0, 1))
-                RadioPartentNode(Node.FirstNode)
+                UpdateParentCheckBoxes(Node.FirstNode)
             End If
             Node = Node.NextNode
         Loop
@@ -229,9 +227,7 @@ Public Class MyTree
             Nodes(0) = m_oCheckedNode
         End If
 out:
-        Dim rNodes As TreeNode() = Nodes
-        Nodes = Nothing
-        Return rNodes
+        Return Nodes
     End Function
 
     '添加一个节点树中子节点的，被勾选的节点数组
@@ -263,7 +259,7 @@ out:
         item = Nothing
         item.ItemHandle = node.Handle
         ' StateMask limits the change to the state-image bits, so other item state is kept.
-        item.Mask = NativeMethods.ItemStateBitEight Or NativeMethods.ItemStateBitSixteen
+        item.Mask = NativeMethods.TVIF_STATE Or NativeMethods.TVIF_HANDLE
         item.StateMask = NativeMethods.StateImageMask
         ' With a state above zero, the item is read first and State is then overwritten with a
         ' fixed value. A state of zero hides the checkbox.
@@ -552,7 +548,6 @@ out:
             Exit Sub
         Else
             Call RemoveChild(node)
-            node = Nothing
         End If
     End Sub
     ''' <summary>
@@ -641,8 +636,8 @@ End Class
 Friend Class NativeMethods
     Public Const GetItemMessage As Integer = 4364
     Public Const SetItemMessage As Integer = 4365
-    Public Const ItemStateBitEight As UInteger = 8UI
-    Public Const ItemStateBitSixteen As UInteger = 16UI
+    Public Const TVIF_STATE As UInteger = 8UI
+    Public Const TVIF_HANDLE As UInteger = 16UI
     Public Const ItemStateBitTwoFiftySix As UInteger = 256UI
     Public Const StateImageMask As Integer = 61440
     Public Const ItemStateBitTwo As Integer = 2
