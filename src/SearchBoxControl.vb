@@ -9,8 +9,8 @@ Public Class SearchBoxControl
         'Designer Support
         Me.InitializeComponent()
 
-        ColHeaderStyle.BackColor = Color.Yellow
-        SelectedColHeaderStyle.BackColor = Color.Orange
+        MatchStyle.BackColor = Color.Yellow
+        SelectedMatchStyle.BackColor = Color.Orange
 
         '取得DPI
         MetroFramework.DpiHelper.GetDpi(Me)
@@ -20,7 +20,7 @@ Public Class SearchBoxControl
         Reset()
 
         ' This is captured after Reset, so it is the width that expanding restores.
-        orginalWidth = Width
+        originalWidth = Width
     End Sub
 
 #Region "Component Designer"
@@ -54,8 +54,8 @@ Public Class SearchBoxControl
         totalFound = 0
     End Sub
 
-    Private ColHeaderStyle As New DataGridViewCellStyle
-    Private SelectedColHeaderStyle As New DataGridViewCellStyle
+    Private MatchStyle As New DataGridViewCellStyle
+    Private SelectedMatchStyle As New DataGridViewCellStyle
     Private m_iSelectedIndex As Integer = 1
     Private totalFound As Integer = 0
     Private resultLabelWidth As Integer = 150 * FormResources.DPIRate
@@ -63,7 +63,7 @@ Public Class SearchBoxControl
     Private Sub txtContent_TextChanged(sender As Object, e As EventArgs) Handles ContentTextBox.TextChanged
         ' New text numbers its matches afresh, from the first.
         m_iSelectedIndex = 1
-        txtContent_search()
+        SearchGrid()
         ControlStatus()
 
         If ContentTextBox.Text = "" Then
@@ -73,9 +73,9 @@ Public Class SearchBoxControl
 
 #End Region
 
-#Region "Funciton"
+#Region "Function"
 
-    Private Sub txtContent_search()
+    Private Sub SearchGrid()
         If m_oGrid Is Nothing Then
             Exit Sub
         End If
@@ -102,10 +102,10 @@ Public Class SearchBoxControl
                     iFound += 1
 
                     If iFound = m_iSelectedIndex Then
-                        m_oGrid.ColHeaderStyle(i) = SelectedColHeaderStyle
-                        data_setSelectedColumn(-1, i)
+                        m_oGrid.ColHeaderStyle(i) = SelectedMatchStyle
+                        ScrollToMatch(-1, i)
                     Else
-                        m_oGrid.ColHeaderStyle(i) = ColHeaderStyle
+                        m_oGrid.ColHeaderStyle(i) = MatchStyle
                     End If
                 End If
             End If
@@ -137,10 +137,10 @@ Public Class SearchBoxControl
                     iFound += 1
 
                     If iFound = m_iSelectedIndex Then
-                        tmpCell.Style = SelectedColHeaderStyle
-                        data_setSelectedColumn(j, k)
+                        tmpCell.Style = SelectedMatchStyle
+                        ScrollToMatch(j, k)
                     Else
-                        tmpCell.Style = ColHeaderStyle
+                        tmpCell.Style = MatchStyle
                     End If
                 ElseIf tmpCell.HasStyle Then
                     ' A non-matching cell loses any style it had, not only a search highlight.
@@ -157,18 +157,17 @@ Public Class SearchBoxControl
     ''' A rowIndexNum of -1 means a header match. Row 0 and header matches leave the vertical scroll
     ''' unchanged.
     ''' </summary>
-    Private Sub data_setSelectedColumn(ByVal rowIndexNum As Integer, columnIndexNum As Integer)
+    Private Sub ScrollToMatch(ByVal rowIndexNum As Integer, columnIndexNum As Integer)
         If rowIndexNum > 0 Then
             Dim totalHeight As Integer = m_oGrid.Height
             ' The division gives a Double that is rounded on assignment. For example, height 300
             ' and row height 22 gives 13.6, which becomes 14, so row 20 puts row 9 (20 - 14 + 3)
             ' at the top.
-            Dim totalRowsCanbeFound As Integer = totalHeight / m_oGrid.Rows(0).Height
-            Dim iDistanceFromLastRow As Integer = rowIndexNum - totalRowsCanbeFound + 3
+            Dim visibleRowCount As Integer = totalHeight / m_oGrid.Rows(0).Height
             Dim iFirstDisplayedRowIndex As Integer
 
-            If rowIndexNum > totalRowsCanbeFound Then
-                iFirstDisplayedRowIndex = rowIndexNum - totalRowsCanbeFound + 3
+            If rowIndexNum > visibleRowCount Then
+                iFirstDisplayedRowIndex = rowIndexNum - visibleRowCount + 3
             Else
                 iFirstDisplayedRowIndex = 0
             End If
@@ -192,22 +191,22 @@ Public Class SearchBoxControl
             End If
         Next
 
-        Dim iColumnWidth As Integer = m_oGrid.Width
-        Dim iDistanceFromLastColumn As Integer
-        If iTotalWidth > iColumnWidth Then
-            iDistanceFromLastColumn = columnIndexNum
+        Dim iGridWidth As Integer = m_oGrid.Width
+        Dim iScrollColIndex As Integer
+        If iTotalWidth > iGridWidth Then
+            iScrollColIndex = columnIndexNum
         Else
-            iDistanceFromLastColumn = iFirstDisplayedColIndex
+            iScrollColIndex = iFirstDisplayedColIndex
         End If
 
-        If iDistanceFromLastColumn >= 0 Then
-            m_oGrid.FirstDisplayedScrollingColumnIndex = iDistanceFromLastColumn
+        If iScrollColIndex >= 0 Then
+            m_oGrid.FirstDisplayedScrollingColumnIndex = iScrollColIndex
         End If
     End Sub
 
     Private Sub ControlStatus()
-        UpButton.Enabled = CBool(If(totalFound <= 0 AndAlso Not CanUpDownWhenNoResult, 0, 1))
-        DownButton.Enabled = CBool(If(totalFound <= 0 AndAlso Not CanUpDownWhenNoResult, 0, 1))
+        UpButton.Enabled = Not (totalFound <= 0 AndAlso Not CanUpDownWhenNoResult)
+        DownButton.Enabled = Not (totalFound <= 0 AndAlso Not CanUpDownWhenNoResult)
 
         If String.IsNullOrEmpty(ContentTextBox.Text) Then
             ClearButton.Image = ButtonImages.Images(0)
@@ -251,7 +250,7 @@ Public Class SearchBoxControl
             m_iSelectedIndex = totalFound
         End If
 
-        txtContent_search()
+        SearchGrid()
         ControlStatus()
     End Sub
 
@@ -270,19 +269,19 @@ Public Class SearchBoxControl
             m_iSelectedIndex = 1
         End If
 
-        txtContent_search()
+        SearchGrid()
         ControlStatus()
     End Sub
 
     Private Sub btnClear_Click(sender As Object, e As EventArgs) Handles ClearButton.Click
         ' With empty text the button shows the search icon and acts as the collapse toggle.
         If String.IsNullOrEmpty(ContentTextBox.Text) AndAlso CanCollopse = True Then
-            CollopseExpend()
+            CollapseExpand()
         End If
 
         ContentTextBox.Text = ""
 
-        txtContent_search()
+        SearchGrid()
         ControlStatus()
     End Sub
 
@@ -302,7 +301,7 @@ Public Class SearchBoxControl
 
 #End Region
 
-#Region "Collopse or expend"
+#Region "Collapse or expand"
 
     Public Event ClearSearch()
 
@@ -348,7 +347,7 @@ Public Class SearchBoxControl
             ' scrolled into view.
             m_iSelectedIndex = value
 
-            txtContent_search()
+            SearchGrid()
             ControlStatus()
         End Set
     End Property
@@ -364,42 +363,42 @@ Public Class SearchBoxControl
         End Set
     End Property
 
-    Private m_bCanCollopse As Boolean = False
+    Private m_bCanCollapse As Boolean = False
 
     Public Property CanCollopse() As Boolean
         Get
-            Return m_bCanCollopse
+            Return m_bCanCollapse
         End Get
         Set(ByVal value As Boolean)
-            m_bCanCollopse = value
+            m_bCanCollapse = value
 
             ' Turning this on toggles the state at once, which collapses an expanded box.
-            If m_bCanCollopse Then
-                CollopseExpend()
+            If m_bCanCollapse Then
+                CollapseExpand()
             End If
         End Set
     End Property
 
-    Private m_bCollopsed As Boolean = False
+    Private m_bCollapsed As Boolean = False
 
     Public Property Collopsed() As Boolean
         Get
-            Return m_bCollopsed
+            Return m_bCollapsed
         End Get
         Set(ByVal value As Boolean)
             ' The toggle runs only when the value actually changes.
-            If m_bCollopsed = value Then Return
+            If m_bCollapsed = value Then Return
 
-            CollopseExpend()
+            CollapseExpand()
         End Set
     End Property
 
-    Private orginalWidth As Integer
+    Private originalWidth As Integer
 
-    Private Sub CollopseExpend()
-        If m_bCollopsed Then
+    Private Sub CollapseExpand()
+        If m_bCollapsed Then
             ContentTextBox.Visible = True
-            Me.Width = orginalWidth
+            Me.Width = originalWidth
 
             SetTextBoxWidth()
         Else
@@ -412,7 +411,7 @@ Public Class SearchBoxControl
         ' Keeps the right edge against the parent's right edge while the width changes. Before the
         ' control is placed in a parent, the location is left to the host.
         If Me.Parent IsNot Nothing Then Me.Location = New Point(Me.Parent.Width - Me.Width, Me.Location.Y)
-        m_bCollopsed = Not m_bCollopsed
+        m_bCollapsed = Not m_bCollapsed
     End Sub
 
 #End Region
