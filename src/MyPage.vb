@@ -257,7 +257,7 @@ Public Class MyPage
     ''' turning paging back on restores it.
     ''' </summary>
     Private mintPageSize, mintPageIndex, mintPageCount, mintRecordNum, mintOrgPageSize As Integer
-    Private mblnShift As Boolean = False
+    Private mblnRejectKey As Boolean = False
     Private mblnShowTitle, mblnByPage As Boolean
     Private mblnIsDesignMode As Boolean
 #End Region
@@ -292,18 +292,18 @@ Public Class MyPage
     Private Sub txtPage_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPage.KeyDown
         ' KeyDown flags any key other than a digit, a keypad digit or Backspace. The following
         ' KeyPress then swallows its character. Enter commits the typed page.
-        mblnShift = False
+        mblnRejectKey = False
         If e.KeyCode = Keys.Enter Then
             NavNum()
         ElseIf e.KeyCode < Keys.D0 OrElse e.KeyCode > Keys.D9 Then
             If e.KeyCode < Keys.NumPad0 OrElse e.KeyCode > Keys.NumPad9 Then
-                If e.KeyCode <> Keys.Back Then mblnShift = True
+                If e.KeyCode <> Keys.Back Then mblnRejectKey = True
             End If
         End If
     End Sub
 
     Private Sub txtPage_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPage.KeyPress
-        If mblnShift Then e.Handled = True
+        If mblnRejectKey Then e.Handled = True
     End Sub
 
     Private Sub txtPage_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPage.LostFocus
@@ -472,38 +472,38 @@ Public Class MyPage
         End If
         ' Each control is placed right after the previous one's width. The widths come from
         ' AutoSize, so label text changes move everything to the right of them.
-        lblRecNum.Left = Label1.Left + Label1.Width + 5
-        Label3.Left = lblRecNum.Left + lblRecNum.Width + 5
-        lblFirst.Left = Label3.Left + Label3.Width + 5
-        lblPrev.Left = lblFirst.Left + lblFirst.Width + 5
-        lblNext.Left = lblPrev.Left + lblPrev.Width + 5
-        lblLast.Left = lblNext.Left + lblNext.Width + 5
-        Label2.Left = lblLast.Left + lblLast.Width + 5
-        lblPageNum.Left = Label2.Left + Label2.Width + 5
-        Label4.Left = lblPageNum.Left + lblPageNum.Width + 5
-        txtPage.Left = Label4.Left + Label4.Width + 5
-        Label5.Left = txtPage.Left + txtPage.Width + 5
-        chkByPage.Left = Label5.Left + Label5.Width + 5
+        lblRecNum.Left = Label1.Left + Label1.Width + Pagination.cstControlSpace
+        Label3.Left = lblRecNum.Left + lblRecNum.Width + Pagination.cstControlSpace
+        lblFirst.Left = Label3.Left + Label3.Width + Pagination.cstControlSpace
+        lblPrev.Left = lblFirst.Left + lblFirst.Width + Pagination.cstControlSpace
+        lblNext.Left = lblPrev.Left + lblPrev.Width + Pagination.cstControlSpace
+        lblLast.Left = lblNext.Left + lblNext.Width + Pagination.cstControlSpace
+        Label2.Left = lblLast.Left + lblLast.Width + Pagination.cstControlSpace
+        lblPageNum.Left = Label2.Left + Label2.Width + Pagination.cstControlSpace
+        Label4.Left = lblPageNum.Left + lblPageNum.Width + Pagination.cstControlSpace
+        txtPage.Left = Label4.Left + Label4.Width + Pagination.cstControlSpace
+        Label5.Left = txtPage.Left + txtPage.Width + Pagination.cstControlSpace
+        chkByPage.Left = Label5.Left + Label5.Width + Pagination.cstControlSpace
         ' chkStatistic is always placed after chkMulti, even when chkMulti is hidden.
-        chkMulti.Left = chkByPage.Left + chkByPage.Width + 80 + 5
-        chkStatistic.Left = chkMulti.Left + chkMulti.Width + 5
+        chkMulti.Left = chkByPage.Left + chkByPage.Width + 80 + Pagination.cstControlSpace
+        chkStatistic.Left = chkMulti.Left + chkMulti.Width + Pagination.cstControlSpace
 
         ' Preview follows chkByPage, chkMulti or chkStatistic, depending on which of the branches
         ' below finds visible.
         If Not chkMulti.Visible Then
-            chkPreview.Left = chkByPage.Left + chkByPage.Width + 5
+            chkPreview.Left = chkByPage.Left + chkByPage.Width + Pagination.cstControlSpace
         ElseIf Not chkStatistic.Visible Then
-            chkPreview.Left = chkMulti.Left + chkMulti.Width + 5
+            chkPreview.Left = chkMulti.Left + chkMulti.Width + Pagination.cstControlSpace
         Else
-            chkPreview.Left = chkStatistic.Left + chkStatistic.Width + 5
+            chkPreview.Left = chkStatistic.Left + chkStatistic.Width + Pagination.cstControlSpace
         End If
 
         ' FilterCheck is positioned by summing the widths of the visible boxes, not from their
         ' Left values.
-        FilterCheck.Left = chkByPage.Left + chkByPage.Width + 5 + _
-            IIf(chkMulti.Visible, chkMulti.Width + 5, 0) + _
-            IIf(chkStatistic.Visible, chkStatistic.Width + 5, 0) + _
-            IIf(chkPreview.Visible, chkPreview.Width + 5, 0)
+        FilterCheck.Left = chkByPage.Left + chkByPage.Width + Pagination.cstControlSpace + _
+            IIf(chkMulti.Visible, chkMulti.Width + Pagination.cstControlSpace, 0) + _
+            IIf(chkStatistic.Visible, chkStatistic.Width + Pagination.cstControlSpace, 0) + _
+            IIf(chkPreview.Visible, chkPreview.Width + Pagination.cstControlSpace, 0)
 
         MainPanel.ResumeLayout(False)
         MainPanel.PerformLayout()
