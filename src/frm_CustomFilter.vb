@@ -103,7 +103,7 @@ Public Class frm_CustomFilter
         Dim ary(1, nCount) As String
         ary(0, 0) = CStr(0)
         ary(1, 0) = " "
-        For i As Integer = 1 To 6
+        For i As Integer = CESEnum_CustomFilterOp.eOpEqual To CESEnum_CustomFilterOp.LessOrEqual
             ary(0, i) = CStr(i)
             ' The sum is taken before the string join: i = 1 gives "R40503".
             ary(1, i) = FormResources.GetStyle("R" & 40502 + i)
@@ -111,7 +111,7 @@ Public Class frm_CustomFilter
         If Not dataType.Equals(Type.GetType("System.DateTime")) _
         AndAlso Not dataType.Equals(Type.GetType("System.Decimal")) _
         AndAlso Not dataType.Equals(Type.GetType("System.Int32")) Then
-            For i As Integer = 11 To 12
+            For i As Integer = CESEnum_CustomFilterOp.eOpLike To CESEnum_CustomFilterOp.eOpNotLike
                 ' Operators 11 and 12 go into columns 7 and 8.
                 ary(0, i - 4) = CStr(i)
                 ary(1, i - 4) = FormResources.GetStyle("R" & 40502 + i)
@@ -142,7 +142,6 @@ Public Class frm_CustomFilter
         Else
             Me.rdoOr.Checked = True
         End If
-        index = 0
         Dim filter As XmlElement
         ' The first child fills the upper row and every later child fills the lower row, so the
         ' last one wins.
@@ -156,7 +155,6 @@ Public Class frm_CustomFilter
             End If
             index += 1
         Next
-        doc = Nothing
     End Sub
 
     Private Sub EnableOk()
@@ -271,9 +269,6 @@ Public Class frm_CustomFilter
         ' Example: "([Name] LIKE '%ab%' OR [Name] = 'c')". The brackets keep an OR pair grouped if
         ' more clauses are joined on.
         Me.strFilters = System.String.Concat("(", conds, ")")
-        doc = Nothing
-        filters = Nothing
-        FTR = Nothing
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
 
