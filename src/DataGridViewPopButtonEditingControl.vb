@@ -45,9 +45,9 @@ Public Class DataGridViewPopButtonEditingControl
     Protected Overrides ReadOnly Property CreateParams() As CreateParams
         Get
             Dim cp As CreateParams = MyBase.CreateParams
-            ' The extra extended style is applied only at run time, never in the designer.
+            ' &H2000000 is WS_EX_COMPOSITED, applied only at run time, never in the designer.
             If (Not Me.DesignMode) And (Not Me.DisplayInDesigner) Then
-                cp.ExStyle = (cp.ExStyle Or 33554432)
+                cp.ExStyle = (cp.ExStyle Or &H2000000)
             End If
             Return cp
         End Get
@@ -147,7 +147,7 @@ Public Class DataGridViewPopButtonEditingControl
             ' Enter flags the cell dirty if the text changed, then still lets the grid handle the
             ' key.
             Case Keys.Enter
-                Me.SetDateTimeValue()
+                Me.MarkDirtyIfChanged()
                 Return False
             Case Else
                 Return False
@@ -167,7 +167,7 @@ Public Class DataGridViewPopButtonEditingControl
     Public Sub PrepareEditingControlForEdit(ByVal selectAll As Boolean) Implements System.Windows.Forms.IDataGridViewEditingControl.PrepareEditingControlForEdit
         Me.DisplayText()
         If (selectAll) Then Me.txt.SelectAll()
-        ' Snapshot taken after DisplayText reloads the cell. SetDateTimeValue compares against it.
+        ' Snapshot taken after DisplayText reloads the cell. MarkDirtyIfChanged compares against it.
         m_CurrentText = Me.txt.Text
     End Sub
 
@@ -182,7 +182,7 @@ Public Class DataGridViewPopButtonEditingControl
     ''' Flags the cell dirty only when the text differs from the snapshot. Committing is left to the
     ''' grid.
     ''' </summary>
-    Private Sub SetDateTimeValue()
+    Private Sub MarkDirtyIfChanged()
         If Me.txt.Text <> m_CurrentText Then
             Me.EditingControlValueChanged = True
             Me.EditingControlDataGridView.NotifyCurrentCellDirty(True)

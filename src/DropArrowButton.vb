@@ -116,8 +116,8 @@ Friend Class DropArrowButton
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-        Dim tmpShape() As Point = {New Point(0, 0), New Point(11, 0), New Point(5, 6)}
-        Dim downArrow() As Point = {New Point(0, 0), New Point(2, 0), New Point(5, 3), New Point(8, 0), New Point(10, 0), _
+        Dim dropTriangle() As Point = {New Point(0, 0), New Point(11, 0), New Point(5, 6)}
+        Dim closeCross() As Point = {New Point(0, 0), New Point(2, 0), New Point(5, 3), New Point(8, 0), New Point(10, 0), _
                                     New Point(6, 4), New Point(10, 8), New Point(8, 8), New Point(5, 5), _
                                     New Point(2, 8), New Point(0, 8), New Point(4, 4)}
         Dim r As New Rectangle
@@ -143,14 +143,14 @@ Friend Class DropArrowButton
             ' Drop style draws an 11x2 bar, then the 11-wide, 6-high triangle starting 3 rows
             ' lower, which leaves a one-row gap.
             e.Graphics.FillRectangle(New SolidBrush(Me.ForeColor), shapeX, shapeY, 11, 2)
-            gp.AddPolygon(tmpShape)
+            gp.AddPolygon(dropTriangle)
             m.Translate(shapeX, shapeY + 3)
             gp.Transform(m)
             e.Graphics.FillPolygon(New SolidBrush(Me.ForeColor), gp.PathPoints)
         Else
             ' The 12-point outline spans 10 by 8 pixels and is drawn for every style other than
             ' Drop, which means Close.
-            gp.AddPolygon(downArrow)
+            gp.AddPolygon(closeCross)
             m.Translate(shapeX, shapeY)
             gp.Transform(m)
             ' Drawing the outline as well as filling it gives the thin diagonal strokes edge
@@ -166,12 +166,12 @@ Friend Class DropArrowButton
     ''' m_hover is changed only by these two handlers. Invalidate makes the hover gradient appear or
     ''' vanish at once.
     ''' </summary>
-    Private Sub MouseEnterevent(ByVal sender As Object, ByVal e As EventArgs) Handles Me.MouseEnter
+    Private Sub DropArrowButton_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles Me.MouseEnter
         m_hover = True
         Me.Invalidate()
     End Sub
 
-    Private Sub MouseLeaveevent(ByVal sender As Object, ByVal e As EventArgs) Handles Me.MouseLeave
+    Private Sub DropArrowButton_MouseLeave(ByVal sender As Object, ByVal e As EventArgs) Handles Me.MouseLeave
         m_hover = False
         Me.Invalidate()
     End Sub

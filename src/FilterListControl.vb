@@ -30,7 +30,7 @@ Public Class FilterListControl
     ''' </summary>
     ''' <remarks></remarks>
     Private strNonBlanks As String = " (" & FormResources.GetMultiLanguage("R40501", "非空白") & ") "
-    Private Const strChr As String = "%^&*"
+    Private Const strSeparator As String = "%^&*"
 
     Private dsFilters As OrderedDictionary
     Private blnBlanksNonBlanks As Boolean
@@ -93,7 +93,7 @@ Public Class FilterListControl
         If FilterCheckList.Items.Count = 0 Then Exit Sub
 
         Dim strSelectedVals() As String
-        strSelectedVals = Split(Me.strSelectedVal, strChr)
+        strSelectedVals = Split(Me.strSelectedVal, strSeparator)
 
         For i As Integer = 0 To FilterCheckList.Items.Count - 1
             If i = 0 Then Continue For
@@ -101,7 +101,7 @@ Public Class FilterListControl
                 If s = strShowAll Then Continue For
                 ' Both sides are wrapped in the separator so only whole values match. For example,
                 ' a saved "ab" does not check the item "abc".
-                If (strChr & FilterCheckList.Items(i).ToString & strChr).Contains(strChr & s & strChr) Then
+                If (strSeparator & FilterCheckList.Items(i).ToString & strSeparator).Contains(strSeparator & s & strSeparator) Then
                     FilterCheckList.SetItemChecked(i, True)
                 End If
             Next
@@ -191,7 +191,7 @@ Public Class FilterListControl
         If FilterCheckList.Items.Count = 0 Then Return ""
         Dim n As Integer = FilterCheckList.Items.Count
 
-        Dim seprator As String = " OR "
+        Dim separator As String = " OR "
         Dim strsearch As String = ""
         Dim str As String = ""
         Dim strfilter As String = ""
@@ -203,11 +203,11 @@ Public Class FilterListControl
                     ' and Non-blank as the last two items.
                     If i = n - 2 Then   '空白
                         strfilter = String.Format("LEN(ISNULL(CONVERT([{0}],'System.String'),''))=0", strColName)
-                        str = str & IIf(str.Length > 0, seprator, "") & strfilter
+                        str = str & IIf(str.Length > 0, separator, "") & strfilter
                         Continue For
                     ElseIf i = n - 1 Then   '非空白
                         strfilter = String.Format("LEN(ISNULL(CONVERT([{0}],'System.String'),''))>0", strColName)
-                        str = str & IIf(str.Length > 0, seprator, "") & strfilter
+                        str = str & IIf(str.Length > 0, separator, "") & strfilter
                         Continue For
                     End If
                 End If
@@ -216,7 +216,7 @@ Public Class FilterListControl
                 ' [Col]='O''Brien'.
                 strsearch = Replace(Me.dsFilters(FilterCheckList.Items(i)).ToString, "'", "''")
                 strfilter = String.Format("[{0}]='{1}'", strColName, strsearch)
-                str = str & IIf(str.Length > 0, seprator, "") & strfilter
+                str = str & IIf(str.Length > 0, separator, "") & strfilter
                 ''where [编号]='编号0' or [编号]='编号3'
             End If
         Next
@@ -229,7 +229,7 @@ Public Class FilterListControl
     End Function
 
     ''' <summary>
-    ''' Joins the checked item texts with strChr, including "All" when it is checked. CheckVal
+    ''' Joins the checked item texts with strSeparator, including "All" when it is checked. CheckVal
     ''' ignores "All" when it restores the checks.
     ''' </summary>
     Private Function GetSelectedVal() As String
@@ -238,7 +238,7 @@ Public Class FilterListControl
         Dim selectedVal As String = ""
         For i As Integer = 0 To FilterCheckList.Items.Count - 1
             If FilterCheckList.GetItemChecked(i) Then
-                selectedVal = selectedVal & IIf(selectedVal.Length > 0, strChr, "") & FilterCheckList.Items(i).ToString
+                selectedVal = selectedVal & IIf(selectedVal.Length > 0, strSeparator, "") & FilterCheckList.Items(i).ToString
             End If
         Next
         Return selectedVal

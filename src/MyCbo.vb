@@ -226,7 +226,7 @@ Public Class MyCbo
     End Sub
 
     Private Shared Function GetLabelWidth(ByVal txtInput As String) As Integer
-        Dim i As Integer, m As Integer, n As Char
+        Dim i As Integer, n As Char
 
         If txtInput = "" Then Return 0
 
@@ -240,8 +240,7 @@ Public Class MyCbo
                 i += 1
             End If
         Next
-        m = i
-        Return m
+        Return i
     End Function
 
 End Class

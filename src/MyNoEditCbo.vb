@@ -15,7 +15,7 @@ Public Class MyNoEditCbo
     ' width in pixels of one character unit
     Private Const CharWidth As Integer = 7
 
-#Region " Contructors "
+#Region " Constructors "
 
     Public Sub New()
         'This call is required by the Windows Form Designer.

@@ -85,10 +85,10 @@ Public Class MyWizardBar
         btnOk.Enabled = enable
     End Sub
 
-    Private Function createLabel(t As String, c As String, index As Integer) As Label
+    Private Function createLabel(pageName As String, caption As String, index As Integer) As Label
         Dim label = New Label
-        label.Name = preLabel + t
-        label.Text = c
+        label.Name = preLabel + pageName
+        label.Text = caption
         label.Font = New Font("宋体", 12)
         label.ForeColor = _labelColor
         label.TextAlign = ContentAlignment.MiddleCenter
@@ -118,7 +118,7 @@ Public Class MyWizardBar
     End Sub
 
 
-    Private Sub tabIdxChanded(sender As Object, e As EventArgs) Handles Tab.SelectedIndexChanged
+    Private Sub tabIdxChanged(sender As Object, e As EventArgs) Handles Tab.SelectedIndexChanged
 
         resetColor()
         ' The caption is "lbl" plus the page Name. SetTab makes them after moving the pages in, and
@@ -128,7 +128,7 @@ Public Class MyWizardBar
 
     End Sub
 
-    Private Function isSelectLabel(labelName As String) As Boolean
+    Private Function isSelectedLabel(labelName As String) As Boolean
         Return Tab.SelectedTab.Name = labelName.Replace(preLabel, "")
     End Function
 
@@ -148,7 +148,7 @@ Public Class MyWizardBar
 
     Private Sub leaveLabel(sender As Object, e As EventArgs)
         ' The hover colour also marks the selected caption, so it stays lit.
-        If isSelectLabel(DirectCast(sender, Label).Name) Then
+        If isSelectedLabel(DirectCast(sender, Label).Name) Then
             Return
         End If
         DirectCast(sender, Label).ForeColor = _labelColor

@@ -66,8 +66,8 @@ Public Class SettingXmlHelper
             Dim headerImage As String = getValueFromElement(ch, "headerImg")
             m_customSetting.customHeaderImg = (headerImage = "1")
 
-            Dim ssIcon As String = getValueFromElement(ch, "customIcon")
-            m_customSetting.customIcon = (ssIcon = "1")
+            Dim customIcon As String = getValueFromElement(ch, "customIcon")
+            m_customSetting.customIcon = (customIcon = "1")
 
             m_customSetting.newsUrl = getValueFromElement(ch, "newsUrl")
             m_customSetting.windowCaption = getValueFromElement(ch, "title")
